@@ -1,13 +1,19 @@
+Option Strict Off
+Option Explicit On
+
 Imports Word = Microsoft.Office.Interop.Word
 
 Friend Module basDocumentGlobals
 
+    ''' <summary>
+    ''' Filled by HookGlobalObjects; each stays Nothing when no control of that name is found.
+    ''' </summary>
     Public WithEvents optMail As Microsoft.Vbe.Interop.Forms.OptionButton
     Public WithEvents optEmail As Microsoft.Vbe.Interop.Forms.OptionButton
     Public WithEvents optFax As Microsoft.Vbe.Interop.Forms.OptionButton
     Public WithEvents optCustomerPickup As Microsoft.Vbe.Interop.Forms.OptionButton
 
-    Private Sub optCustomerPickup_Click()
+    Private Sub optCustomerPickup_Click() Handles optCustomerPickup.Click
         On Error Resume Next
         ' The note is written only into regular documents, never into templates; any error, such
         ' as a missing bookmark, is ignored.

@@ -21,6 +21,17 @@ Module basUtils
 
     End Sub
 
+    ''' <summary>
+    ''' Replaces the text of the named bookmark on the current document; the bookmark is added again
+    ''' around the new text, so it can be written again.
+    ''' </summary>
+    Public Sub WriteBookmarkText(ByVal BookmarkName As String, ByVal Text As String)
+        Dim rng As Word.Range = CurrentDocument.Bookmarks.Item(BookmarkName).Range
+
+        rng.Text = Text
+        CurrentDocument.Bookmarks.Add(BookmarkName, rng)
+    End Sub
+
     Public Function FileExists(ByVal FileName As String) As Boolean
         On Error Resume Next
         ' An error from a bad path is skipped, and the function then returns its default of False.
