@@ -13,6 +13,13 @@ Public Class OfficeCodeBehind
 
     Friend WithEvents ThisApplication As Microsoft.Office.Interop.Word.Application
 
+    Public Sub _Startup(ByVal application As Object, ByVal document As Object)
+        ThisApplication = CType(application, Microsoft.Office.Interop.Word.Application)
+        ThisDocument = CType(document, Microsoft.Office.Interop.Word.Document)
+        HookGlobalObjects()
+        CreateSupplyToolbar()
+    End Sub
+
     Public Sub _Shutdown()
         ' The Close handler clears this flag, so if it is still set, run the handler here so its
         ' work is not skipped.
