@@ -15,14 +15,26 @@ Public Class frmMain
     Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         On Error GoTo ErrHandler
         Dim rstClients As ADODB.Recordset
-        Dim adpOleDb As OleDbDataAdapter
         Dim dstAcctClout As DataSet
+        Dim tblClients As DataTable
+        Dim rowClient As DataRow
+        Dim i As Integer
 
         'Get active clients and populate combobox
         rstClients = mData.GetActiveCustomerList
-        adpOleDb = New OleDbDataAdapter
         dstAcctClout = New DataSet
-        adpOleDb.Fill(dstAcctClout, CType(rstClients, Object), "ActiveClients")
+        tblClients = dstAcctClout.Tables.Add("ActiveClients")
+        For i = 0 To rstClients.Fields.Count - 1
+            tblClients.Columns.Add(rstClients.Fields(i).Name)
+        Next
+        Do While Not rstClients.EOF
+            rowClient = tblClients.NewRow
+            For i = 0 To rstClients.Fields.Count - 1
+                rowClient(i) = rstClients.Fields(i).Value
+            Next
+            tblClients.Rows.Add(rowClient)
+            rstClients.MoveNext()
+        Loop
 
         cboSelectClient.DataSource = dstAcctClout.Tables("ActiveClients")
         cboSelectClient.DisplayMember = "CompanyName"
