@@ -149,5 +149,27 @@ ErrHandler:
 
     End Sub
 
+    Private Sub cbFormEdit_Click(ByVal Ctrl As Microsoft.Office.Core.CommandBarButton, ByRef CancelDefault As Boolean) Handles cbFormEdit.Click
+        Dim frm As New frmMain
+
+        ' Ok and Cancel only hide the wizard, so its outcome and values can still be read here.
+        frm.ShowDialog()
+        If frm.txtWizardType.Text = "Ok" Then
+            SaveFormData(frm)
+        End If
+        frm.Dispose()
+    End Sub
+
+    Private Sub cbFinalizeButton_Click(ByVal Ctrl As Microsoft.Office.Core.CommandBarButton, ByRef CancelDefault As Boolean) Handles cbFinalizeButton.Click
+        Dim dal As New clsDAL
+        Dim ContractID As String
+
+        ContractID = dal.InsertContract(CurrentDocument.Variables.Item("ClientID").Value, CurrentDocument.Variables.Item("AgreementDate").Value, CurrentDocument.FullName)
+        If ContractID = "0" Then
+            MsgBox("This contract could not be posted to the client tracking database. Please contact your administrator.")
+        Else
+            MsgBox("This contract has been posted to the client tracking database as contract number " & ContractID & ".")
+        End If
+    End Sub
 
 End Module
