@@ -20,7 +20,7 @@ Public Module WordHost
         doc.Content.Text = "SUPPLY AND SERVICE AGREEMENT" & vbLf & "Contents" & vbLf & "Distribution: Mail, Fax, Email or Customer Pickup" & vbLf & "Office only: " & vbLf & vbLf
         Dim officeOnly As Integer = doc.Content.Text.IndexOf("Office only: ") + 13
         doc.Bookmarks.Add("xTemplateOfficeOnly", doc.Range(officeOnly, officeOnly))
-        doc.TablesOfContents.Add(doc.Range(29, 37))
+        doc.TablesOfContents.Add(doc.Range(29, 37)) ' the "Contents" line
         For Each name As String In New String() {"optMail", "optFax", "optEmail", "optCustomerPickup"}
             Dim shape As New InlineShape
             shape.OLEFormat.Object = New OptionButton(name, group)

@@ -153,11 +153,10 @@ Namespace Microsoft.Office.Interop.Word
             Return v
         End Function
 
-        Default Public ReadOnly Property Item(ByVal Index As Object) As Variable
+        Default Public ReadOnly Property Item(ByVal Name As String) As Variable
             Get
-                If TypeOf Index IsNot String Then Return mItems(CInt(Index) - 1)
-                Dim v As Variable = Find(CStr(Index))
-                If v Is Nothing Then Throw New ArgumentException("The document has no variable named " & CStr(Index) & ".")
+                Dim v As Variable = Find(Name)
+                If v Is Nothing Then Throw New ArgumentException("The document has no variable named " & Name & ".")
                 Return v
             End Get
         End Property
