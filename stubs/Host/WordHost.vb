@@ -9,6 +9,8 @@ Imports Microsoft.Vbe.Interop.Forms
 
 Public Module WordHost
 
+    Private Const Usage As String = "Type: choose ITEM | click CAPTION | option NAME | show | close"
+
     ''' <summary>
     ''' Opens a new document on the template folder, holding what the customization looks up in its
     ''' template: the four distribution option buttons, the office-only bookmark and a table of contents.
@@ -17,10 +19,13 @@ Public Module WordHost
         Dim doc As New Document(New Application, TemplateFolder, DocumentPath, If(AsTemplate, WdDocumentType.wdTypeTemplate, WdDocumentType.wdTypeDocument))
         Dim group As New List(Of OptionButton)
 
-        doc.Content.Text = "SUPPLY AND SERVICE AGREEMENT" & vbLf & "Contents" & vbLf & "Distribution: Mail, Fax, Email or Customer Pickup" & vbLf & "Office only: " & vbLf & vbLf
-        Dim officeOnly As Integer = doc.Content.Text.IndexOf("Office only: ") + 13
+        Dim text As String = "SUPPLY AND SERVICE AGREEMENT" & vbLf & "Contents" & vbLf & "Distribution: Mail, Fax, Email or Customer Pickup" & vbLf & "Office only: " & vbLf & vbLf
+        Dim contents As Integer = text.IndexOf("Contents")
+        Dim officeOnly As Integer = text.IndexOf("Office only: ") + "Office only: ".Length
+
+        doc.Content.Text = text
         doc.Bookmarks.Add("xTemplateOfficeOnly", doc.Range(officeOnly, officeOnly))
-        doc.TablesOfContents.Add(doc.Range(29, 37)) ' the "Contents" line
+        doc.TablesOfContents.Add(doc.Range(contents, contents + "Contents".Length))
         For Each name As String In New String() {"optMail", "optFax", "optEmail", "optCustomerPickup"}
             Dim shape As New InlineShape
             shape.OLEFormat.Object = New OptionButton(name, group)
@@ -37,8 +42,8 @@ Public Module WordHost
         Dim customization As New SupplyContract.OfficeCodeBehind
 
         customization._Startup(doc.Application, doc)
-        Console.WriteLine(Describe(doc, "toolbars"))
-        Console.WriteLine("Type: choose ITEM | click CAPTION | option NAME | show | close")
+        Console.WriteLine(DescribeToolbars(doc))
+        Console.WriteLine(Usage)
         Do
             Console.Write("> ")
             Dim line As String = Console.ReadLine()
@@ -82,36 +87,41 @@ Public Module WordHost
                     button.Value = True
                 End If
             Case "show"
-                Console.WriteLine(Describe(doc, "document"))
+                Console.WriteLine(DescribeDocument(doc))
             Case "close"
                 doc.RaiseClose()
                 customization._Shutdown()
                 Console.WriteLine("Closed " & doc.FullName)
                 Return False
             Case Else
-                Console.WriteLine("Type: choose ITEM | click CAPTION | option NAME | show | close")
+                Console.WriteLine(Usage)
         End Select
         Return True
     End Function
 
     ''' <summary>
-    ''' What Word shows of the document: its toolbars, or its text, variables, bookmarks, option
-    ''' buttons and table of contents.
+    ''' What Word shows of the document's toolbars: each control, and a combo's items.
     ''' </summary>
-    Public Function Describe(ByVal doc As Document, ByVal part As String) As String
+    Public Function DescribeToolbars(ByVal doc As Document) As String
         Dim text As New Text.StringBuilder
-        If part = "toolbars" Then
-            For Each bar As CommandBar In doc.CommandBars
-                text.AppendLine("Toolbar: " & bar.Name)
-                For Each c As CommandBarControl In bar.Controls
-                    text.Append("  [" & c.Caption & "]" & If(c.Enabled, "", " (disabled)"))
-                    Dim combo As CommandBarComboBox = TryCast(c, CommandBarComboBox)
-                    If combo IsNot Nothing Then text.Append(" " & String.Join(" | ", Enumerable.Range(1, combo.ListCount).Select(Function(i) combo.List(i))))
-                    text.AppendLine()
-                Next
+        For Each bar As CommandBar In doc.CommandBars
+            text.AppendLine("Toolbar: " & bar.Name)
+            For Each c As CommandBarControl In bar.Controls
+                text.Append("  [" & c.Caption & "]" & If(c.Enabled, "", " (disabled)"))
+                Dim combo As CommandBarComboBox = TryCast(c, CommandBarComboBox)
+                If combo IsNot Nothing Then text.Append(" " & String.Join(" | ", Enumerable.Range(1, combo.ListCount).Select(Function(i) combo.List(i))))
+                text.AppendLine()
             Next
-            Return text.ToString()
-        End If
+        Next
+        Return text.ToString()
+    End Function
+
+    ''' <summary>
+    ''' What Word shows of the document: its text, variables, bookmarks, option buttons and table of
+    ''' contents.
+    ''' </summary>
+    Public Function DescribeDocument(ByVal doc As Document) As String
+        Dim text As New Text.StringBuilder
         text.AppendLine("Document: " & doc.FullName & " on template " & doc.AttachedTemplate.Path)
         text.AppendLine(doc.Content.Text)
         For Each v As Variable In doc.Variables
