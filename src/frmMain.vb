@@ -60,7 +60,7 @@ ErrHandler:
     Private Sub cboSelectClient_Change(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim rstClient As ADODB.Recordset
 
-        If txtClientID.Text = cboSelectClient.Text Then Exit Sub
+        If txtClientID.Text = CType(cboSelectClient.SelectedValue, String) Then Exit Sub
 
         If txtClientID.Text <> "" And mAutoChange = False Then
             If MsgBox("Do you want to change the client information? This will overwrite the existing client information in this form.", MsgBoxStyle.OKCancel) = MsgBoxResult.Cancel Then

@@ -48,6 +48,7 @@ Public Class WizardTests
             s.Perform("click Edit Info", Sub(f)
                                              ClickOk(f)
                                              Choose("Contoso Pharmaceuticals")(f)
+                                             WordSession.Find(Of TextBox)(f, "txtName").Text = "Contoso Pharma (edited)"
                                              Choose("Alpine Labs")(f)
                                              shown = WordSession.Find(Of TextBox)(f, "txtName").Text
                                              WordSession.Find(Of Button)(f, "cmdCancel").PerformClick()
@@ -56,7 +57,7 @@ Public Class WizardTests
                                          Sub(f) f.DialogResult = DialogResult.Cancel)
             Assert.Equal({"frmMain", "Please select a customer from the list of customers.",
                           "Do you want to change the client information? This will overwrite the existing client information in this form."}, s.Dialogs)
-            Assert.Equal("Contoso Pharmaceuticals", shown)
+            Assert.Equal("Contoso Pharma (edited)", shown)
             Assert.Equal(0, s.Doc.Variables.Count)
             Assert.True(s.Customization.FindControl("optMail").Value)
         End Using
