@@ -11,10 +11,11 @@ Module basUtils
     ''' "Incomplete".
     ''' </summary>
     Public Sub ResetDocumentVariables()
-        Dim xVar As Word.Variable
+        Dim i As Integer
 
-        For Each xVar In CurrentDocument.Variables
-            xVar.Delete()
+        ' Deleted from the last back, as deleting during For Each would skip every other variable.
+        For i = CurrentDocument.Variables.Count To 1 Step -1
+            CurrentDocument.Variables(i).Delete()
         Next
 
         CurrentDocument.Variables.Add("Status", "Incomplete")

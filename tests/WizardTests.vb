@@ -19,6 +19,9 @@ Public Class WizardTests
         Dim clients As String() = Nothing
         Dim prepBy As String = Nothing
         Using s As New WordSession
+            ' Variables from an earlier Edit Info are all replaced.
+            s.Doc.Variables.Add("Status", "Final")
+            s.Doc.Variables.Add("ClientID", "0")
             s.Perform("click Edit Info", Sub(f)
                                              clients = WordSession.Find(Of ComboBox)(f, "cboSelectClient").Items.Cast(Of Data.DataRowView)().Select(Function(r) CStr(r("CompanyName"))).ToArray()
                                              Choose("Contoso Pharmaceuticals")(f)

@@ -153,10 +153,12 @@ Namespace Microsoft.Office.Interop.Word
             Return v
         End Function
 
-        Default Public ReadOnly Property Item(ByVal Name As String) As Variable
+        ' Index is the variable's name or, as in Word, its number from 1.
+        Default Public ReadOnly Property Item(ByVal Index As Object) As Variable
             Get
-                Dim v As Variable = Find(Name)
-                If v Is Nothing Then Throw New ArgumentException("The document has no variable named " & Name & ".")
+                If TypeOf Index Is Integer Then Return mItems(CInt(Index) - 1)
+                Dim v As Variable = Find(CStr(Index))
+                If v Is Nothing Then Throw New ArgumentException("The document has no variable named " & CStr(Index) & ".")
                 Return v
             End Get
         End Property
@@ -167,9 +169,14 @@ Namespace Microsoft.Office.Interop.Word
             End Get
         End Property
 
-        ' A copy is walked, so a variable may be deleted during For Each.
-        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return mItems.ToArray().GetEnumerator()
+        ' Walked by index on the live collection, as Word does: deleting a variable during For Each
+        ' skips the one after it.
+        Public Iterator Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
+            Dim i As Integer = 0
+            Do While i < mItems.Count
+                Yield mItems(i)
+                i += 1
+            Loop
         End Function
 
         Friend Sub Remove(ByVal v As Variable)
