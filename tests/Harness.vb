@@ -46,7 +46,8 @@ Friend Class WordSession
     End Function
 
     Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs)
-        Dim f As Form = System.Windows.Forms.Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(x) x.Visible AndAlso Not mSeen.Contains(x))
+        ' A form with a DialogResult is already closing: Mono may still show a wizard hidden in its Load.
+        Dim f As Form = System.Windows.Forms.Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(x) x.Visible AndAlso x.DialogResult = DialogResult.None AndAlso Not mSeen.Contains(x))
         If f Is Nothing Then Return
         mSeen.Add(f)
         ' A timer's Tick is not entered again while it runs, so a new timer answers the dialogs that
