@@ -89,17 +89,17 @@ Module basToolbars
         On Error GoTo ErrHandler
 
         Dim file As Object
-        Dim thisapp As Object
+        Dim fso As Object
 
         ' The prompt must stay the first item, because the Insert handler compares the selected
         ' text with it.
         cb.AddItem(C_CBOSELECTTEXT)
 
-        thisapp = CreateObject("Scripting.FileSystemObject")
+        fso = CreateObject("Scripting.FileSystemObject")
 
         ' Each file is listed by its name before ".doc", so "Warranty.doc" shows as "Warranty"; a
         ' name without ".doc" raises an error.
-        For Each file In thisapp.GetFolder(CurrentDocument.AttachedTemplate.path & "\data\fragments").Files
+        For Each file In fso.GetFolder(CurrentDocument.AttachedTemplate.path & "\data\fragments").Files
 
             cb.AddItem(Left(file.Name, InStr(1, file.Name, ".doc") - 1))
 

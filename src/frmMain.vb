@@ -15,15 +15,15 @@ Public Class frmMain
     Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         On Error GoTo ErrHandler
         Dim rstClients As ADODB.Recordset
-        Dim dstAcctClout As DataSet
+        Dim dstActiveClients As DataSet
         Dim tblClients As DataTable
         Dim rowClient As DataRow
         Dim i As Integer
 
         'Get active clients and populate combobox
         rstClients = mData.GetActiveCustomerList
-        dstAcctClout = New DataSet
-        tblClients = dstAcctClout.Tables.Add("ActiveClients")
+        dstActiveClients = New DataSet
+        tblClients = dstActiveClients.Tables.Add("ActiveClients")
         For i = 0 To rstClients.Fields.Count - 1
             tblClients.Columns.Add(rstClients.Fields(i).Name)
         Next
@@ -36,7 +36,7 @@ Public Class frmMain
             rstClients.MoveNext()
         Loop
 
-        cboSelectClient.DataSource = dstAcctClout.Tables("ActiveClients")
+        cboSelectClient.DataSource = dstActiveClients.Tables("ActiveClients")
         cboSelectClient.DisplayMember = "CompanyName"
         cboSelectClient.ValueMember = "ClientID"
         cboSelectClient.SelectedIndex = -1
