@@ -26,7 +26,7 @@ ErrHandler:
         Dim myResult As New ADODB.Recordset
 
         ' A client-side cursor keeps the rows available after the connection is cleared below.
-        myResult.CursorLocation = 3 'adUseClient
+        myResult.CursorLocation = ADODB.CursorLocationEnum.adUseClient
         myResult.Open("qryActiveClientList", mConn, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
 
         myResult.ActiveConnection = Nothing
@@ -54,9 +54,9 @@ ErrHandler:
 
         myResult = New ADODB.Recordset
         With myResult
-            .CursorLocation = 3 'adUseClient
-            .CursorType = 3 'adOpenStatic
-            .LockType = 4 'adLockBatchOptimistic 'update and then submit
+            .CursorLocation = ADODB.CursorLocationEnum.adUseClient
+            .CursorType = ADODB.CursorTypeEnum.adOpenStatic
+            .LockType = ADODB.LockTypeEnum.adLockBatchOptimistic 'update and then submit
             .Source = cmd 'Set source of recordset to command object
             .Open()
         End With
@@ -76,7 +76,7 @@ ErrHandler:
 
         On Error GoTo ErrHandler
         cmd.ActiveConnection = mConn
-        cmd.CommandType = 1 'adCmdText
+        cmd.CommandType = CommandTypeEnum.adCmdText
 
         cmd.CommandText = "INSERT INTO tblContracts(ClientID, AgreementDate, NetworkPath) Values(?, ?, ?)"
         ' The size is at least 1, so "ABC" gives 3 and "" gives 1; prefixing "" turns Nothing into
@@ -85,8 +85,7 @@ ErrHandler:
         cmd.Parameters.Append(cmd.CreateParameter("AgreementDate", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, Math.Max(Len(AgreementDate), 1), "" & AgreementDate))
         cmd.Parameters.Append(cmd.CreateParameter("NetworkPath", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, Math.Max(Len(FileNetworkPath), 1), "" & FileNetworkPath))
 
-        ' 128 is adExecuteNoRecords, so no recordset is built for the insert.
-        cmd.Execute(, , 128)
+        cmd.Execute(, , ADODB.ExecuteOptionEnum.adExecuteNoRecords)
 
         cmd = Nothing
 

@@ -8,12 +8,21 @@ Imports MySqlConnector
 
 Namespace ADODB
 
+    Public Enum CursorLocationEnum
+        adUseClient = 3
+    End Enum
+
     Public Enum CursorTypeEnum
         adOpenStatic = 3
     End Enum
 
     Public Enum LockTypeEnum
         adLockReadOnly = 1
+        adLockBatchOptimistic = 4
+    End Enum
+
+    Public Enum ExecuteOptionEnum
+        adExecuteNoRecords = 128
     End Enum
 
     Public Enum CommandTypeEnum
@@ -73,10 +82,10 @@ Namespace ADODB
             Return New Parameter With {.Name = Name, .Value = Value}
         End Function
 
-        ' Options 128 (adExecuteNoRecords) runs the command without building a recordset.
+        ' Options adExecuteNoRecords runs the command without building a recordset.
         Public Function Execute(Optional ByRef RecordsAffected As Object = Nothing, Optional ByRef Parameters As Object = Nothing, Optional ByVal Options As Integer = -1) As Recordset
             Using db As MySqlCommand = Prepared()
-                If Options = 128 Then
+                If Options = ExecuteOptionEnum.adExecuteNoRecords Then
                     RecordsAffected = db.ExecuteNonQuery()
                     Return Nothing
                 End If
@@ -104,9 +113,9 @@ Namespace ADODB
 
     ' Every recordset is read whole when it opens, so its rows stay after ActiveConnection is cleared.
     Public Class Recordset
-        Public Property CursorLocation As Integer
-        Public Property CursorType As Integer
-        Public Property LockType As Integer
+        Public Property CursorLocation As CursorLocationEnum
+        Public Property CursorType As CursorTypeEnum
+        Public Property LockType As LockTypeEnum
         Public Property Source As Object
         Public Property ActiveConnection As Object
         Friend Names As New List(Of String)
