@@ -1,7 +1,6 @@
 Option Strict Off
 Option Explicit On
 Imports System.data
-Imports System.data.oleDb
 Public Class frmMain
     Private mData As clsDAL = New clsDAL
     Private mAutoChange As Boolean
